@@ -14,6 +14,14 @@ Public Class Form1
     ''' SerialPort1_DataReceived sets it to 1 whenever any data arrives.
     ''' </summary>
     Private flag As Integer
+    ' One receive pass: up to the 4096 bytes of the port's read buffer, and the byte read past
+    ' the end when the last one is the first of a two-byte code.
+    Private RDat(4096) As Byte
+
+    ' Windows' profile calls, which keep the settings in 78kMon.ini.
+    Private Declare Function GetPrivateProfileInt Lib "kernel32" Alias "GetPrivateProfileIntA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
+    Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
