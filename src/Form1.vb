@@ -22,6 +22,7 @@ Public Class Form1
     Private Declare Function GetPrivateProfileInt Lib "kernel32" Alias "GetPrivateProfileIntA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Private WithEvents MonoReceive As System.Windows.Forms.Timer
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
@@ -94,6 +95,10 @@ Public Class Form1
         TextBox3.Invoke(f, New Object() {str})
     End Sub
 
+    Private Sub MonoReceive_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MonoReceive.Tick
+        If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(SerialPort1, Nothing)
+    End Sub
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
@@ -101,6 +106,11 @@ Public Class Form1
         ' is missing.
         Me.Left = GetPrivateProfileInt("FORM", "Form1.Left", 100, My.Application.Info.DirectoryPath & "\78kMon.ini")
         Me.Top = GetPrivateProfileInt("FORM", "Form1.Top", 100, My.Application.Info.DirectoryPath & "\78kMon.ini")
+
+        ' Mono never raises SerialPort1.DataReceived, so there a timer reads the port instead.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            MonoReceive = New System.Windows.Forms.Timer(components) With {.Interval = 50, .Enabled = True}
+        End If
 
 
         'デフォルトの設定 
