@@ -45,9 +45,8 @@ Public Class Form1
 
     Private Sub AddData(ByVal str As String)
         TextBox3.Text &= str
-        ' Moves the caret so that the newest text comes into view. Values past the end are clamped
-        ' to the end.
-        TextBox3.SelectionStart = 10000
+        ' Moves the caret to the end so that the newest text comes into view.
+        TextBox3.SelectionStart = TextBox3.TextLength
     End Sub
     Delegate Sub AddDataDelegate(ByVal str As String)
 
@@ -215,8 +214,19 @@ Public Class Form1
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Try
-            ' WriteLine adds SerialPort.NewLine after the CR.
-            SerialPort1.WriteLine("jmp f000" + vbCr)
+            ' Starts the RAM program at f000.
+            SerialPort1.Write("jmp f000" + vbCr)
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        Exit Sub
+    End Sub
+
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
+        Try
+            ' Starts the program at the address in TextBox2.
+            SerialPort1.Write("jmp " & TextBox2.Text & vbCr)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)

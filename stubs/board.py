@@ -40,7 +40,9 @@ class Board:
                     line, self.line = self.line.decode('ascii', 'replace').strip(), b''
                     print('command:', repr(line), flush=True)
                     self.command(line.split())
-                elif c != b'\n':
+                elif c == b'\n':
+                    print('stray LF ignored', flush=True)
+                else:
                     self.line += c
             elif c == b':':
                 self.record = ''

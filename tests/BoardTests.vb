@@ -147,6 +147,30 @@ Public Class BoardTests
     End Sub
 
     <Fact>
+    Public Sub RunButtonsSendTheirCommandsEndingInCrAlone()
+        Connect()
+        Ctl(F, "TextBox2").Text = "f123"
+        For Each button In {"Button6", "Button7", "Button11", "Button15", "Button16"}
+            Click(F, button)
+        Next
+        Assert.True(WaitFor(Function() Shown.Contains("停止しました") AndAlso Shown.EndsWith("> ")), Shown)
+        SyncLock Taken
+            Assert.Equal({"command: ''", "command: 'jmp f000'", "command: 'jmp 2000'", "command: 'jmp f123'",
+                          "command: 'jmp f000'", "command: 'x'"}, Taken.Skip(1))
+        End SyncLock
+    End Sub
+
+    <Fact>
+    Public Sub LongDumpEndsInView()
+        Connect()
+        Ctl(F, "TextBox6").Text = "4096"
+        Click(F, "Button4")
+        Assert.True(WaitFor(Function() Shown.Contains("FFF0  00") AndAlso Shown.EndsWith("> ")), Shown)
+        Dim box = DirectCast(Ctl(F, "TextBox3"), TextBox)
+        Assert.Equal(box.TextLength, box.SelectionStart)
+    End Sub
+
+    <Fact>
     Public Sub ClearEmptiesTheReplies()
         Connect()
         Click(F, "Button14")
