@@ -30,6 +30,7 @@ Public Class BoardTests
         F.Dispose()
         Board.Kill()
         IO.File.Delete(Port)
+        IO.File.Delete(Port & ".hex")
     End Sub
 
     Private ReadOnly Property Shown As String
