@@ -25,9 +25,12 @@ class Board:
     def __init__(self, write):
         self.write = write
         self.memory = bytearray(0x10000)
-        self.mode = 'command'
         self.line = b''
-        self.record = None
+        self.begin('command')
+
+    def begin(self, mode):
+        """Enters a mode; load and flash count their records and blocks afresh."""
+        self.mode, self.record = mode, None
         self.stored = self.records = 0
         self.bad = None
         self.block = 0x2000
@@ -69,10 +72,7 @@ class Board:
             self.memory[numbers[0] & 0xFFFF] = numbers[1] & 0xFF
             self.write(PROMPT)
         elif name in ('load', 'flash') and not args:
-            self.mode, self.record = name, None
-            self.stored = self.records = 0
-            self.bad = None
-            self.block = 0x2000
+            self.begin(name)
         elif name == 'jmp' and numbers and len(numbers) == 1:
             self.write(message('%04X番地から実行します' % numbers[0]) + PROMPT)
         elif name == 'x' and not args:
