@@ -72,10 +72,11 @@ Public Class Form1
             'shift jis -> unicode
             For i = 0 To ccount - 1
 
-                ' A byte above 127 is taken as the first of a two-byte code and joined with the
-                ' next byte as high*256+low. For example, &H82 followed by &HA0 gives &H82A0,
-                ' which Chr maps through the system code page.
-                If 127 < RDat(i) Then
+                ' A byte above 127, other than a half-width katakana (&HA1 to &HDF), is taken as
+                ' the first of a two-byte code and joined with the next byte received as
+                ' high*256+low. For example, &H82 followed by &HA0 gives &H82A0, which Chr maps
+                ' through the system code page.
+                If 127 < RDat(i) And (RDat(i) < &HA1 Or &HDF < RDat(i)) And i < ccount - 1 Then
                     'push a 2byte code locale is taken into account. 
                     str = str + Chr(RDat(i) * 256 + RDat(i + 1))
                     ' Skip the second byte, which is already used.
@@ -317,6 +318,7 @@ Public Class Form1
         Dim count As Integer
         Dim start, [end], start1 As Integer
         Dim limit As Integer
+        Dim waitEnd As Date
 
         '初期化 
         TextBox3.Text = ""
@@ -350,6 +352,7 @@ Public Class Form1
             SerialPort1.Write("flash" + vbCr)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Flash is written in blocks of &H400 (1 KiB), starting at &H2400. A record at or above
@@ -376,12 +379,22 @@ Public Class Form1
                 If (start1 < limit) Then
                     SerialPort1.Write(bs, start, [end] - start)
                 Else
+                    ' Replies that have already come are read first, so that only data that comes
+                    ' back after the end record ends the wait.
+                    Do While (SerialPort1.BytesToRead > 0)
+                        My.Application.DoEvents()
+                    Loop
                     flag = 0
                     SerialPort1.Write(":00000001FF" & vbCr)
-                    ' This wait ends only when data comes back from the board. DoEvents keeps the
-                    ' form responsive meanwhile.
+                    ' This wait ends when data comes back from the board, or with an error after 5
+                    ' seconds of silence. DoEvents keeps the form responsive meanwhile.
+                    waitEnd = Now.AddSeconds(5)
                     Do While (flag = 0)
                         My.Application.DoEvents()
+                        If (Now > waitEnd) Then
+                            MessageBox.Show("ボードからの応答がありません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
+                        End If
                     Loop
                     SerialPort1.Write(bs, start, [end] - start)
                     limit += &H400
@@ -392,10 +405,18 @@ Public Class Form1
         ' Close the remaining blocks up to &H4000. For example, if limit ends at &H3000, five more
         ' end records are sent (&H3000, &H3400, &H3800, &H3C00, &H4000).
         While (limit <= &H4000)
+            Do While (SerialPort1.BytesToRead > 0)
+                My.Application.DoEvents()
+            Loop
             flag = 0
             SerialPort1.Write(":00000001FF" & vbCr)
+            waitEnd = Now.AddSeconds(5)
             Do While (flag = 0)
                 My.Application.DoEvents()
+                If (Now > waitEnd) Then
+                    MessageBox.Show("ボードからの応答がありません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
             Loop
             limit += &H400
         End While
@@ -590,6 +611,10 @@ Public Class Form1
 
         ' note_f.csv is read from the same folder as the chosen CSV.
         noteFileName = Path.GetDirectoryName(selectedFiles(0)) + "\note_f.csv"
+        If (System.IO.File.Exists(noteFileName) = False) Then
+            MessageBox.Show("ファイルが見つかりません", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
 
         Using parser As TextFieldParser = New TextFieldParser(noteFileName)
             parser.TextFieldType = FieldType.Delimited
@@ -605,7 +630,8 @@ Public Class Form1
                     j = 0
                     For Each currentField In currentRow
                         ' Val gives 0 for a field that is not numeric.
-                        noteAry(i, j) = Val(currentField)
+                        ' Values past the array's 151 rows or 4 columns are not kept.
+                        If i <= 150 And j <= 3 Then noteAry(i, j) = Val(currentField)
                         j += 1
                     Next
                     ' A skipped malformed line does not use up a row.

@@ -11,6 +11,7 @@ than dumps and the prompt are short Japanese messages in Shift-JIS, full-width c
 import os
 import signal
 import sys
+import time
 import tty
 
 PROMPT = b'\r\n> '
@@ -107,6 +108,7 @@ class Board:
             else:
                 self.write(message('%dバイト書込みました' % self.stored) + PROMPT)
         elif kind == 1:
+            time.sleep(0.2)  # programming a block takes the board a moment
             print('block %04X closed' % self.block, flush=True)
             self.write(message('%04Xブロック書込完了' % self.block))
             self.block += 0x400

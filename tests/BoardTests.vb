@@ -125,6 +125,9 @@ Public Class BoardTests
     Public Sub RomFlashWaitsForEveryBlock()
         Connect()
         Ctl(F, "TextBox4").Text = HexFile(":022000001122AB", ":02240000334463", ":022C0000556617", ":00000001FF")
+        ' The reply to a dump, come but not yet read, must not pass for the first block's answer.
+        Click(F, "Button4")
+        Threading.Thread.Sleep(300)
         Click(F, "Button8")
         Assert.Equal(8, Text.RegularExpressions.Regex.Matches(Shown, "ブロック書込完了").Count)
         Ctl(F, "TextBox7").Text = "2000"
@@ -133,6 +136,24 @@ Public Class BoardTests
         Assert.True(WaitFor(Function() Shown.Contains("2C00  55 66 00")), Shown)
         Assert.Contains("2000  11 22 00", Shown)
         Assert.Contains("2400  33 44 00", Shown)
+    End Sub
+
+    <Fact>
+    Public Sub RomFlashEndsWithAnErrorWhenNoBoardAnswers()
+        Ctl(F, "TextBox4").Text = HexFile(":02240000334463", ":00000001FF")
+        Assert.Equal({"エラー"}, Click(F, "Button8"))
+
+        Connect()
+        Process.Start("kill", "-STOP " & Board.Id).WaitForExit()
+        ' Wakes the board if the wait goes on, so that the test fails rather than hangs.
+        Dim wake As New Timer With {.Interval = 10000, .Enabled = True}
+        AddHandler wake.Tick, Sub()
+                                  wake.Stop()
+                                  Process.Start("kill", "-CONT " & Board.Id).WaitForExit()
+                              End Sub
+        Assert.Equal({"エラー"}, Click(F, "Button8"))
+        Assert.True(wake.Enabled)
+        wake.Dispose()
     End Sub
 
     <Fact>

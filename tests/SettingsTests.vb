@@ -50,5 +50,10 @@ Public Class SettingsTests
             Assert.Equal(csv, Ctl(f, "TextBox9").Text)
         End Using
         Assert.Contains("SRCFile=" & csv, IO.File.ReadAllText(IniFile))
+
+        IO.File.Delete(IO.Path.Combine(dir, "note_f.csv"))
+        Using f = Open()
+            Assert.Equal({"My CSV file Browser", "エラー"}, Click(f, "Button17", csv))
+        End Using
     End Sub
 End Class
