@@ -14,8 +14,7 @@ Public Class Form1
     ''' SerialPort1_DataReceived sets it to 1 whenever any data arrives.
     ''' </summary>
     Private flag As Integer
-    ' One receive pass: up to the 4096 bytes of the port's read buffer, and the byte read past
-    ' the end when the last one is the first of a two-byte code.
+    ' One receive pass: up to the 4096 bytes of the port's read buffer.
     Private RDat(4096) As Byte
 
     ' Windows' profile calls, which keep the settings in 78kMon.ini.
