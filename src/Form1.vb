@@ -439,7 +439,7 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Button12_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         ' This is a relative name, so Button13 resolves it against the current directory.
         WritePrivateProfileString("FILE", "RAMFile", "S4_2.hex", My.Application.Info.DirectoryPath & "\78kMon.ini")
     End Sub
