@@ -315,7 +315,7 @@ Public Class Form1
         Dim bs() As Byte
         Dim len As Long
         Dim count As Integer
-        Dim start, [end], start1 As Integer
+        Dim start, [end], recordAddress As Integer
         Dim limit As Integer
         Dim waitEnd As Date
 
@@ -362,10 +362,10 @@ Public Class Form1
                 start = count
                 ' Characters 3 to 6 after ':' are the 4-digit record address. For example,
                 ' ":10240000..." gives &H2400.
-                start1 = Val("&H" + Chr(bs(count + 3)) + Chr(bs(count + 4)) + Chr(bs(count + 5)) + Chr(bs(count + 6)))
+                recordAddress = Val("&H" + Chr(bs(count + 3)) + Chr(bs(count + 4)) + Chr(bs(count + 5)) + Chr(bs(count + 6)))
                 ' The end record ":00000001FF" has address 0000, so the scan stops there. Any
                 ' record at address 0 also ends it.
-                If (start1 = 0) Then Exit For
+                If (recordAddress = 0) Then Exit For
             ElseIf (bs(count) = &HA) Then
                 ' LF ends a record. The bytes from ':' up to the LF are sent, so a CR before the
                 ' LF is sent too.
@@ -375,7 +375,7 @@ Public Class Form1
                 ' For a record past limit, the current block is first closed with an end record.
                 ' The loop waits for the board's reply, then sends the record. Limit moves up one
                 ' block for each such record.
-                If (start1 < limit) Then
+                If (recordAddress < limit) Then
                     SerialPort1.Write(bs, start, [end] - start)
                 Else
                     ' Replies that have already come are read first, so that only data that comes
