@@ -468,12 +468,12 @@ Public Class Form1
                     Try
                         'データを送信する必要があります。 コマンドプロンプトを出す
                         SerialPort1.Write(vbCr)
-                    Catch ex1 As Exception
-                        MessageBox.Show(ex1.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Catch ex As Exception
+                        MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
-                Catch ex2 As Exception
-                    MessageBox.Show(ex2.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 End Try
 
@@ -499,8 +499,8 @@ Public Class Form1
                 '書き込みモードにする
                 Try
                     SerialPort1.Write("load" + vbCr)
-                Catch ex3 As Exception
-                    MessageBox.Show(ex3.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
 
@@ -515,8 +515,8 @@ Public Class Form1
                 fs.Close()
                 Try
                     SerialPort1.Write(str)
-                Catch ex4 As Exception
-                    MessageBox.Show(ex4.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If
