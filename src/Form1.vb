@@ -292,11 +292,9 @@ Public Class Form1
         End Try
 
         Dim str As String = ""
-        Dim count As Integer = 0
         readLength = fs.Read(bs, 0, bs.Length)
         Do While readLength > 0
             str &= utf.GetString(bs, 0, readLength)
-            count += 1
             readLength = fs.Read(bs, 0, bs.Length)
         Loop
         fs.Close()
@@ -505,11 +503,9 @@ Public Class Form1
 
 
                 Dim str As String = ""
-                Dim count As Integer = 0
                 readLength = fs.Read(bs, 0, bs.Length)
                 Do While readLength > 0
                     str &= utf.GetString(bs, 0, readLength)
-                    count += 1
                     readLength = fs.Read(bs, 0, bs.Length)
                 Loop
                 fs.Close()
@@ -556,9 +552,7 @@ Public Class Form1
 
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         Dim selectedFiles As String()
-        Dim srcFileName As String
         Dim noteFileName As String
-        Dim noteFs As FileStream
         ' Indices run 0 to 150 by 0 to 3, so the array holds 151 rows of up to 4 values.
         Dim noteAry(150, 3) As Single
         Dim i, j As Integer
